@@ -90,7 +90,7 @@ Partial Public Class Form1
         Next
         CheckedListBox1.SetItemChecked(40, RoySlotsInfo <> "")
         CheckedListBox1.SetItemChecked(41, MewtwoSlotsInfo <> "")
-        Button3.Enabled = CheckedListBox1.CheckedIndices.Contains(CheckedListBox1.SelectedIndex)
+        CheckedListBox1_SelectedIndexChanged(CheckedListBox1, EventArgs.Empty)
         If VariableSlotsInfo = "" And Not quiet Then MsgBox("This GCT holds no costume slots code.")
     End Sub
 
