@@ -87,8 +87,9 @@ Partial Public Class Form2
         End If
 
         ' The flags let an explicit pick of "None" (index 0) still write "02". Otherwise the first
-        ' byte is left as it was read.
+        ' byte is left as it was read, as it is when the box holds typed text that names no team.
         If (ColorClicked And ColorChanged) Or ComboBox2.SelectedIndex > 0 Then
+            colorstring = selected2.Substring(0, 2)
             If ComboBox2.SelectedItem = "None" Then colorstring = "02"
             If ComboBox2.SelectedItem = "Red" Then colorstring = "00"
             If ComboBox2.SelectedItem = "Green" Then colorstring = "03"
@@ -113,9 +114,8 @@ Partial Public Class Form2
             End If
         Catch ex As Exception
             MsgBox("Error")
-            ' On any failure the string is cut to everything before the entry plus the edited
-            ' entry.
-            f1.VariableSlotsInfo = f1.VariableSlotsInfo.Substring(0, f1.CheckedListBox1.SelectedIndex * 48 + 16 + offset) + selected2
+            ' On any failure the slots code is left as it was and nothing more is written.
+            Exit Sub
         End Try
 
         f1.UpdateGCT()

@@ -12,13 +12,20 @@ Public Class Form1Tests
     End Function
 
     ' Edits a character as the user does: select it, open Form2 as Button3 does, pick and Apply.
-    Private Sub Apply(ByVal f1 As Form1, ByVal index As Integer, ByVal count As Integer, ByVal team As Integer)
+    ' Typed text replaces the pick in the team box, as when the user clicks it, picks, then types.
+    Private Sub Apply(ByVal f1 As Form1, ByVal index As Integer, ByVal count As Integer, ByVal team As Integer, Optional ByVal typed As String = Nothing)
         f1.CheckedListBox1.SetSelected(index, True)
         Dim f2 As New Form2
         f2.f1 = f1
         f2.Show()
         f2.ComboBox1.SelectedIndex = count - 1
         f2.ComboBox2.SelectedIndex = team
+        If typed IsNot Nothing Then
+            GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f2.ComboBox2, New Object() {EventArgs.Empty})
+            f2.ColorChanged = True
+            f2.ComboBox2.SelectedIndex = -1
+            f2.ComboBox2.Text = typed
+        End If
         f2.Button1.PerformClick()
     End Sub
 
@@ -47,6 +54,7 @@ Public Class Form1Tests
         Dim f1 As Form1 = OpenGct()
         Dim length As Integer = FileHex(f1).Length
         Apply(f1, 21, 5, 1)
+        Apply(f1, 22, 3, 1, "Purple")
         Apply(f1, 23, 4, 3)
 
         Dim hex As String = FileHex(f1)
@@ -55,6 +63,8 @@ Public Class Form1Tests
         Dim wario As String = hex.Substring(32 + 21 * 48, 64)
         Assert.Equal("00", wario.Substring(0, 2))
         Assert.Equal("0C", wario.Substring(20, 2))
+        ' Text typed over a picked team matches no team, so Meta Knight keeps the team it had.
+        Assert.Equal("02", hex.Substring(32 + 16 + 22 * 48, 2))
         Dim pit As String = hex.Substring(32 + 16 + 23 * 48, 48)
         Assert.Equal("01", pit.Substring(0, 2))
         Assert.Equal("0C", pit.Substring(16, 2))
@@ -73,6 +83,16 @@ Public Class Form1Tests
         Dim roy As String = hex.Substring(f1.RoySlotsOffset * 2, 64)
         Assert.Equal(Form1.RoyCodeLine + "03", roy.Substring(0, 18))
         Assert.Equal("0C", roy.Substring(32, 2))
+
+        ' A GCT that has lost Roy's code since it was opened: the edit fails, the timer closes its
+        ' error box, and the file is left as it is.
+        Dim changed As Byte() = Form1.HexStringToByteArray(hex.Substring(0, f1.RoySlotsOffset * 2) + "F000000000000000")
+        File.WriteAllBytes(f1.globalname, changed)
+        Dim closer As New Timer With {.Interval = 200, .Enabled = True}
+        AddHandler closer.Tick, Sub() Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) Not TypeOf f Is Form1 And Not TypeOf f Is Form2)?.Close()
+        Apply(f1, 40, 5, 1)
+        closer.Dispose()
+        Assert.Equal(changed, File.ReadAllBytes(f1.globalname))
     End Sub
 
     <Fact>
