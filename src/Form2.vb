@@ -26,7 +26,6 @@ Partial Public Class Form2
         Dim index As Integer
         Dim colorindex As Integer
 
-        colorindex = 10
         index = f1.CheckedListBox1.SelectedIndex
 
         ' Later checks overwrite earlier ones, so the most specific mode wins. Keep this order.
